@@ -41,7 +41,7 @@ Namespace cntFkeyPanel
             Me.Controls.Add(mpbrBar)
             For intI = 1 To 12
                 mbtnKey(intI) = New Button With {.Tag = intI, .Font = New Font("MS UI Gothic", 10.0!)}
-                mbtnKey(intI).SetBounds(4 + (intI - 1) * 84, 28, 80, 64)
+                mbtnKey(intI).SetBounds(4 + (intI - 1) * 84, 26, 80, 56)
                 AddHandler mbtnKey(intI).Click, AddressOf subKey_Click
                 AddHandler mbtnKey(intI).MouseEnter, AddressOf subKey_MouseEnter
                 AddHandler mbtnKey(intI).MouseLeave, AddressOf subKey_MouseLeave
