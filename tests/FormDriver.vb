@@ -2,6 +2,8 @@ Imports System.Linq
 Imports System.Reflection
 Imports Npgsql
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' Runs the program's main form as its Sub Main does, and answers the modal windows it opens:
 ' message boxes are recorded and closed; a file dialog is given FileAnswer (Nothing cancels it)
 ' and the name it proposed is kept; any other modal form is handed to FormAnswer.
@@ -15,7 +17,12 @@ Public Module FormDriver
     Private WithEvents mtmrModal As New Timer With {.Interval = 100}
     Private ReadOnly mflgPrivate As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
-    Public Function StartMainForm() As mFrmH7832RS
+    Public ReadOnly Property SettingsFile As String = Path.Combine(AppFolder, "INI", "初期設定.xml")
+
+    ' Starts from the shipped settings file, with strStaff as the default staff.
+    Public Function StartMainForm(Optional ByVal answer As Action(Of Form) = Nothing, Optional ByVal strStaff As String = "00001") As mFrmH7832RS
+        Dim strShipped = File.ReadAllText(Path.Combine(AppFolder, "..", "..", "..", "..", "src", "INI", "初期設定.xml"))
+        File.WriteAllText(SettingsFile, strShipped.Replace("<Xml担当者>00001<", "<Xml担当者>" & strStaff & "<"))
         For Each frmLeft As Form In Application.OpenForms.Cast(Of Form)().ToList()
             frmLeft.Close()
         Next
@@ -30,7 +37,7 @@ Public Module FormDriver
         gdtbHotel = New DataTable : gdtbBus = New DataTable
         Messages.Clear()
         FileAnswer = Nothing
-        FormAnswer = Sub(f) f.Close()
+        FormAnswer = If(answer, Sub(f) f.Close())
         mtmrModal.Start()
         Dim frm As New mFrmH7832RS
         frm.Show()

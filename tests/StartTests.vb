@@ -24,12 +24,10 @@ Public Class StartTests
 
     <Fact>
     Public Sub F1_ClosesAndWritesStaffBack()
-        Dim strIni = Path.Combine(AppFolder, "INI", "初期設定.xml")
-        File.WriteAllText(strIni, File.ReadAllText(strIni).Replace("<Xml担当者>00001<", "<Xml担当者>1<"))
-        Dim frm = StartMainForm()
+        Dim frm = StartMainForm(strStaff:="1")
         Press(frm, Keys.F1)
         Assert.True(frm.IsDisposed)
-        Assert.Contains("<Xml担当者>00001</Xml担当者>", File.ReadAllText(strIni))
+        Assert.Contains("<Xml担当者>00001</Xml担当者>", File.ReadAllText(SettingsFile))
         Assert.False(mcnnMate.State = ConnectionState.Open)
     End Sub
 
