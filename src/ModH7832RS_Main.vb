@@ -135,7 +135,7 @@ Public Module ModH7832RS_Main
     Public gint2LineFlag As Integer
     Public gintMax_colam As Integer
     Public gstrCSV_File_Name As String
-    Public gstrCSV_File_Co As String
+    Public gstrCSV_File_Co As Integer
     Public gintOK_Co As Integer
     Public gintNG_Co As Integer
     Public gintWrite_Co As Integer
