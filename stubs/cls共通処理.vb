@@ -147,7 +147,9 @@ Namespace cls共通処理
                     dlg.Title = mstrCSV_Read_Title
                     dlg.InitialDirectory = mstrCSV_Read_Path
                     dlg.FileName = mstrCSV_Raed_Name
-                    dlg.Filter = "CSVファイル(" & mstrCSV_Read_File_Name & ")|" & mstrCSV_Read_File_Name & "|すべてのファイル(*.*)|*.*"
+                    ' File names are matched without regard to case, as on the original system.
+                    dlg.Filter = "CSVファイル(" & mstrCSV_Read_File_Name & ")|" & mstrCSV_Read_File_Name & ";" &
+                                 mstrCSV_Read_File_Name.ToLower() & "|すべてのファイル(*.*)|*.*"
                     If dlg.ShowDialog() <> DialogResult.OK Then
                         mintCSV_Read_Status = 1
                         Exit Sub
