@@ -477,7 +477,7 @@ Partial Public Class FrmH7832RS_変更
             strData(2) = Format(If(CType(Me.Controls("ChkT" & Format(intI, "00")), CheckBox).Checked, 1, 0), "0000")
             strData(3) = Format(CInt(Val(Me.Controls("TxtC" & Format(intI, "00")).Text)), "000")
             strData(4) = Format(If(FncChkM(intI).Checked, 1, 0), "00000")
-            Dim objXml As Object = mXml画面定義
+            Dim objXml As ValueType = mXml画面定義     'Object では渡すときに複製される
             GetType(mFrmH7832RS.XmlData).GetField(mstr項目(intI - 2)).SetValue(objXml, Join(strData, ","))
             mXml画面定義 = CType(objXml, mFrmH7832RS.XmlData)
         Next

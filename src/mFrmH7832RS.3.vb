@@ -276,9 +276,11 @@ Partial Public Class mFrmH7832RS
 
                 frmR.gblnRead_only = False
                 frmR.ShowDialog()
-                ' The screen is reset only when the edit form reports gblnSetFlag True. Closing it
-                ' without that leaves the current file name and counts on screen.
+                ' The saved definitions are read back and the screen is reset only when the edit form
+                ' reports gblnSetFlag True. Closing it without that leaves the current file name and
+                ' counts on screen.
                 If frmR.gblnSetFlag = True Then
+                    Call subXml_画面定義_Read()
                     Call sub画面初期化()
                 End If
                 frmR = Nothing
