@@ -40,6 +40,7 @@ Namespace cls共通処理
         Public Xml週開始曜日 As String
         Public Xml下代表示 As String
         Public XmlTotalPage As String
+        Public XmlSPOOL_PATH As String          'プリンターがない時の印刷先（レポートエンジンの代わり）
     End Class
 
     Public Class clsCommDB
@@ -83,6 +84,7 @@ Namespace cls共通処理
                 Using objReader As New StreamReader(mstrINI_Path)
                     Xml初期設定 = DirectCast(mserializer.Deserialize(objReader), clsXml初期設定)
                 End Using
+                If Xml初期設定.XmlSPOOL_PATH <> "" Then GrapeCity.ActiveReports.Document.Printer.SpoolFolder = Xml初期設定.XmlSPOOL_PATH
                 Return True
             Catch ex As Exception
                 Return False
