@@ -33,7 +33,6 @@ Namespace GrapeCity.ActiveReports
                 Document.Pages.Add(bmpPage)
                 Using g = Graphics.FromImage(bmpPage)
                     g.Clear(Color.White)
-                    g.PageUnit = GraphicsUnit.Inch
                     g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
                     Dim sngTop As Single = Margin
                     PageHeader.Draw(g, sngTop, Nothing, Document.Pages.Count)
@@ -111,7 +110,8 @@ Namespace GrapeCity.ActiveReports.SectionReportModel
                 End If
                 Using fmt As New StringFormat With {.Alignment = ctl.Alignment, .Trimming = StringTrimming.EllipsisCharacter}
                     g.DrawString(strText, ctl.Font, Brushes.Black,
-                                 New RectangleF(SectionReport.Margin + ctl.Left, sngTop + ctl.Top, ctl.Width, ctl.Height), fmt)
+                                 New RectangleF((SectionReport.Margin + ctl.Left) * SectionReport.Dpi, (sngTop + ctl.Top) * SectionReport.Dpi,
+                                                ctl.Width * SectionReport.Dpi, ctl.Height * SectionReport.Dpi), fmt)
                 End Using
             Next
         End Sub

@@ -33,6 +33,9 @@ Public Class ReportTests
         Assert.Equal({"2", "3", "4"}, rpt.DataSource.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("ライン"))).ToArray())
         Assert.Equal("  店舗(9)", rpt.DataSource.Rows(0)("エラー内容"))
         Assert.Single(rpt.Document.Pages)
+        Dim bmpPage = rpt.Document.Pages(0)
+        Dim intTop = CInt((GrapeCity.ActiveReports.SectionReport.Margin + rpt.PageHeader.Height) * bmpPage.VerticalResolution)
+        Assert.Contains(Enumerable.Range(0, bmpPage.Width \ 2), Function(x) Enumerable.Range(intTop, 37).Any(Function(y) bmpPage.GetPixel(x, y).R < 128))
         frm.Close()
     End Sub
 
