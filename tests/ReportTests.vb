@@ -21,15 +21,21 @@ Public Class ReportTests
         Return Ctl(Of cntFkeyPanel.cntFkeyPanel)(frm, "CntFP").mcntFPstrMsg
     End Function
 
-    <Fact>
-    Public Sub F5_PreviewShowsTheFaultyRows()
-        Dim frm = ReadErrors(3)
+    ' F5, and the report of the preview it opened.
+    Private Shared Function Preview(ByVal frm As Form) As rptH7832RS
         Dim rpt As rptH7832RS = Nothing
         FormAnswer = Sub(f)
                          rpt = DirectCast(f, mFrmRptPrint).mrpt
                          f.Close()
                      End Sub
         Press(frm, Keys.F5)
+        Return rpt
+    End Function
+
+    <Fact>
+    Public Sub F5_PreviewShowsTheFaultyRows()
+        Dim frm = ReadErrors(3)
+        Dim rpt = Preview(frm)
         Assert.Equal({"2", "3", "4"}, rpt.DataSource.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("ライン"))).ToArray())
         Assert.Equal("  店舗(9)", rpt.DataSource.Rows(0)("エラー内容"))
         Assert.Single(rpt.Document.Pages)
@@ -42,12 +48,7 @@ Public Class ReportTests
     <Fact>
     Public Sub F5_ManyRowsRunOverNumberedPages()
         Dim frm = ReadErrors(60)
-        Dim rpt As rptH7832RS = Nothing
-        FormAnswer = Sub(f)
-                         rpt = DirectCast(f, mFrmRptPrint).mrpt
-                         f.Close()
-                     End Sub
-        Press(frm, Keys.F5)
+        Dim rpt = Preview(frm)
         Assert.Equal(60, rpt.DataSource.Rows.Count)
         Assert.Equal(2, rpt.Document.Pages.Count)
         frm.Close()
