@@ -1,7 +1,6 @@
 ' Stand-in for the maker's master and booking classes ([CLASS]): each reads its master table of the
 ' company from the database (PostgreSQL here) into the caller's DataTable; clsYOYAKU writes the
 ' booking tables.
-Imports System.Reflection
 Imports Npgsql
 
 Namespace [CLASS]
