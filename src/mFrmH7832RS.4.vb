@@ -139,18 +139,46 @@ Partial Public Class mFrmH7832RS
         CntFP.mcntFPintPbar(1) = 0
         CntFP.cntsubFP_Disp(6)
 
-        Do While StRd_CSV.Peek <> -1
+        Try
+            Do While StRd_CSV.Peek <> -1
 
-            wstrbuff = StRd_CSV.ReadLine()
-            wstrAryReadCsv = Split(wstrbuff, ",")
+                wstrbuff = StRd_CSV.ReadLine()
+                wstrAryReadCsv = Split(wstrbuff, ",")
 
-            wintGyou_No = wintGyou_No + 1
+                wintGyou_No = wintGyou_No + 1
 
-            If wintGyou_No = 1 Then
-                ' These header rules must match the ones in FncCSV_File_Cheak, or data
-                ' numbering shifts.
-                If gint1LineFlag > 0 Or gint2LineFlag > 0 Then
-                Else
+                If wintGyou_No = 1 Then
+                    ' These header rules must match the ones in FncCSV_File_Cheak, or data
+                    ' numbering shifts.
+                    If gint1LineFlag > 0 Or gint2LineFlag > 0 Then
+                    Else
+                        wintData_No = wintData_No + 1
+
+                        If FncCSV_Data_処理(wstrbuff, wintData_No) = False Then
+
+                            FncCSV読込処理 = False
+                            Exit Do
+
+                        End If
+                    End If
+                End If
+                If wintGyou_No = 2 Then
+
+                    If gint1LineFlag > 0 And gint2LineFlag > 0 Then
+
+                    Else
+
+                        wintData_No = wintData_No + 1
+
+                        If FncCSV_Data_処理(wstrbuff, wintData_No) = False Then
+
+                            FncCSV読込処理 = False
+                            Exit Do
+
+                        End If
+                    End If
+                End If
+                If wintGyou_No > 2 Then
                     wintData_No = wintData_No + 1
 
                     If FncCSV_Data_処理(wstrbuff, wintData_No) = False Then
@@ -160,50 +188,25 @@ Partial Public Class mFrmH7832RS
 
                     End If
                 End If
-            End If
-            If wintGyou_No = 2 Then
 
-                If gint1LineFlag > 0 And gint2LineFlag > 0 Then
+                If wintGyou_No Mod 100 = 0 Then
+                    lblOK_Co.Text = Format(gintOK_Co, "#,##0")
+                    lblNG_Co.Text = Format(gintNG_Co, "#,##0")
+                    lblOK_Co.Refresh()
+                    lblNG_Co.Refresh()
 
-                Else
-
-                    wintData_No = wintData_No + 1
-
-                    If FncCSV_Data_処理(wstrbuff, wintData_No) = False Then
-
-                        FncCSV読込処理 = False
-                        Exit Do
-
-                    End If
-                End If
-            End If
-            If wintGyou_No > 2 Then
-                wintData_No = wintData_No + 1
-
-                If FncCSV_Data_処理(wstrbuff, wintData_No) = False Then
-
-                    FncCSV読込処理 = False
-                    Exit Do
 
                 End If
-            End If
 
-            If wintGyou_No Mod 100 = 0 Then
-                lblOK_Co.Text = Format(gintOK_Co, "#,##0")
-                lblNG_Co.Text = Format(gintNG_Co, "#,##0")
-                lblOK_Co.Refresh()
-                lblNG_Co.Refresh()
+                ' Progress advances by data row, so header lines do not move the bar.
+                CntFP.mcntFPintPbar(1) = wintData_No
+                CntFP.cntsubFP_Disp(6)
 
 
-            End If
-
-            ' Progress advances by data row, so header lines do not move the bar.
-            CntFP.mcntFPintPbar(1) = wintData_No
-            CntFP.cntsubFP_Disp(6)
-
-
-        Loop
-        StRd_CSV.Close()
+            Loop
+        Finally
+            StRd_CSV.Close()
+        End Try
     End Function
 
     Private Function FncCSV_Data_処理(ByVal strData As String, ByVal intLine As Integer) As Boolean
@@ -269,7 +272,7 @@ Partial Public Class mFrmH7832RS
             End If
         End If
 
-        ' Numeric format is checked before the zero and length checks because those call CLng,
+        ' Numeric format is checked before the zero and length checks because those call CDbl,
         ' which throws on non-numeric text.
         If FncNumeric_check(strData, wint数値型check) Then
 
@@ -320,8 +323,8 @@ Partial Public Class mFrmH7832RS
 
         If intNumeric = 1 Then
             If intZero = 1 Then
-                ' CLng rounds first, so "0.4" counts as zero and fails a required check.
-                If CLng(strData) = 0 Then
+                ' The value is rounded first, so "0.4" counts as zero and fails a required check.
+                If Math.Round(CDbl(strData)) = 0 Then
                     FncZero_check = False
                 End If
             End If
@@ -353,7 +356,7 @@ Partial Public Class mFrmH7832RS
             ' For numeric fields intByte is a digit count, not bytes; intByte = 5 allows
             ' values up to 99999.
             wlngMax = (10 ^ intByte) - 1
-            If CLng(strData) > wlngMax Then
+            If Math.Round(CDbl(strData)) > wlngMax Then
                 FncByte_check = False
             End If
         End If

@@ -60,13 +60,15 @@ Public Class ReadTests
             Row(202701150001, 1, "", 36, "12345", 37, 0, 42, 0),
             Row(202701320001, 33, 250000, 34, 123, 76, 20260230),
             Row(202701150000, 23, 9, 26, 999, 69, 99, 74, 7, 71, 9),
-            Row(202701150004, 1, 2, 18, "あいうえおかきくけこさしすせそたちつてとなにぬねのは")))
+            Row(202701150004, 1, 2, 18, "あいうえおかきくけこさしすせそたちつてとなにぬねのは"),
+            Row(202701150005, 9, "123456789012345678901", 12, "99999999999999999999")))
         Press(frm, Keys.F10)
         Assert.Equal(" ,店舗(Z),客１人数(B)", gudtYoyaku(1).mstrErr)
         Assert.Equal(" ,予約番号(202701320001),利用開始時間(250000)", gudtYoyaku(2).mstrErr)
         Assert.Equal(123, gudtYoyaku(2).gintRE_TIME)
         Assert.Equal(" ,予約番号(202701150000),ﾀｲﾌﾟｺｰﾄﾞ(9),前泊ﾎﾃﾙｺｰﾄﾞ(999),バス会社(99),添乗員ｺｰﾄﾞ(9),受付者ｺｰﾄﾞ(7)", gudtYoyaku(3).mstrErr)
         Assert.Equal(" ,団体名称１(B),客２食事ｺｰﾄﾞ(2)", gudtYoyaku(4).mstrErr)
+        Assert.Equal(" ,旅行会社ｺｰﾄﾞ(B),手配会社ｺｰﾄﾞ(B)", gudtYoyaku(5).mstrErr)
         frm.Close()
     End Sub
 
