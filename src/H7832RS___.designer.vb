@@ -638,7 +638,7 @@ Partial Class FrmH7832RS_変更
         Me.ChkM03.Location = New System.Drawing.Point(224, 253)
         Me.ChkM03.Name = "ChkM03"
         Me.ChkM03.Size = New System.Drawing.Size(15, 14)
-        Me.ChkM03.TabIndex = C_F確定
+        Me.ChkM03.TabIndex = 12
         Me.ChkM03.Tag = "0"
         Me.ChkM03.UseVisualStyleBackColor = True
         Me.ChkM03.Visible = False

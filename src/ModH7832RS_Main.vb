@@ -181,10 +181,6 @@ Public Module ModH7832RS_Main
     Public gintIniTotalPage As Integer
 #End Region
 
-#Region "ファンクションキー"
-    Public Const C_F確定 As Integer = 12                            'F12 確定
-#End Region
-
 #Region "ファンクションキー色"
     Public gcolBフリー As Color = Color.LightYellow
     Public gcolFフリー As Color = Color.Black

@@ -341,7 +341,9 @@ Partial Public Class mFrmH7832RS
                     gudtYoyaku(intLine).gintSUBNO = 1
                     'データ書き込み(Insert)
                     FncWrite_Item_main = FncYoyaku_Insert(intLine)
-                    gintTouroku_Co = gintTouroku_Co + 1
+                    If FncWrite_Item_main = True Then
+                        gintTouroku_Co = gintTouroku_Co + 1
+                    End If
                 End If
             End If
         End With
