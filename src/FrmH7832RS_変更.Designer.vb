@@ -171,7 +171,7 @@ Partial Class FrmH7832RS_変更
         Me.ChkT30 = New System.Windows.Forms.CheckBox()
         Me.ChkM29 = New System.Windows.Forms.CheckBox()
         Me.ChkT29 = New System.Windows.Forms.CheckBox()
-        Me.CheckBox28 = New System.Windows.Forms.CheckBox()
+        Me.ChkM28 = New System.Windows.Forms.CheckBox()
         Me.ChkT28 = New System.Windows.Forms.CheckBox()
         Me.ChkM27 = New System.Windows.Forms.CheckBox()
         Me.ChkT27 = New System.Windows.Forms.CheckBox()

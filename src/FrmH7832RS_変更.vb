@@ -172,7 +172,7 @@ Partial Public Class FrmH7832RS_変更
     Friend WithEvents ChkT30 As System.Windows.Forms.CheckBox
     Friend WithEvents ChkM29 As System.Windows.Forms.CheckBox
     Friend WithEvents ChkT29 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox28 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkM28 As System.Windows.Forms.CheckBox
     Friend WithEvents ChkT28 As System.Windows.Forms.CheckBox
     Friend WithEvents ChkM27 As System.Windows.Forms.CheckBox
     Friend WithEvents ChkT27 As System.Windows.Forms.CheckBox
@@ -425,7 +425,7 @@ Partial Public Class FrmH7832RS_変更
             Me.Controls("lblM" & Format(intI, "00")).Text = strData(1).Trim
             CType(Me.Controls("ChkT" & Format(intI, "00")), CheckBox).Checked = CInt(strData(2)) = 1
             Me.Controls("TxtC" & Format(intI, "00")).Text = CStr(CInt(strData(3)))
-            FncChkM(intI).Checked = CInt(strData(4)) = 1
+            CType(Me.Controls("ChkM" & Format(intI, "00")), CheckBox).Checked = CInt(strData(4)) = 1
         Next
 
         '定義確認の場合は変更不可
@@ -476,7 +476,7 @@ Partial Public Class FrmH7832RS_変更
             strData = Split(Fnc項目(intI), ",")
             strData(2) = Format(If(CType(Me.Controls("ChkT" & Format(intI, "00")), CheckBox).Checked, 1, 0), "0000")
             strData(3) = Format(CInt(Val(Me.Controls("TxtC" & Format(intI, "00")).Text)), "000")
-            strData(4) = Format(If(FncChkM(intI).Checked, 1, 0), "00000")
+            strData(4) = Format(If(CType(Me.Controls("ChkM" & Format(intI, "00")), CheckBox).Checked, 1, 0), "00000")
             Dim objXml As ValueType = mXml画面定義     'Object では渡すときに複製される
             GetType(mFrmH7832RS.XmlData).GetField(mstr項目(intI - 2)).SetValue(objXml, Join(strData, ","))
             mXml画面定義 = CType(objXml, mFrmH7832RS.XmlData)
@@ -493,12 +493,6 @@ Partial Public Class FrmH7832RS_変更
     '行番号の定義（カンマ区切り）
     Private Function Fnc項目(ByVal intI As Integer) As String
         Return CStr(GetType(mFrmH7832RS.XmlData).GetField(mstr項目(intI - 2)).GetValue(mXml画面定義))
-    End Function
-
-    '行番号のＭＦﾁｪｯｸ（28 行目は CheckBox28）
-    Private Function FncChkM(ByVal intI As Integer) As CheckBox
-        If intI = 28 Then Return CheckBox28
-        Return CType(Me.Controls("ChkM" & Format(intI, "00")), CheckBox)
     End Function
 
     '画面が読込む定義ファイル（mFrmH7832RS.subXml_画面定義_Read と同じ場所）

@@ -11,7 +11,7 @@ Public Class DefinitionTests
         Dim strShown As String = Nothing
         FormAnswer = Sub(f)
                          strShown = Ctl(Of Label)(f, "lblM37").Text & "|" & Ctl(Of CheckBox)(f, "ChkT37").Checked & "|" &
-                                    Ctl(Of TextBox)(f, "TxtC37").Text & "|" & Ctl(Of CheckBox)(f, "CheckBox28").Checked & "|" &
+                                    Ctl(Of TextBox)(f, "TxtC37").Text & "|" & Ctl(Of CheckBox)(f, "ChkM28").Checked & "|" &
                                     Ctl(Of TextBox)(f, "TxtC37").Enabled & "|" & Ctl(Of cntFkeyPanel.cntFkeyPanel)(f, "CntFP").mcntFPintF_FUNC(12)
                          f.Close()
                      End Sub
