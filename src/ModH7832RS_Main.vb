@@ -135,7 +135,7 @@ Public Module ModH7832RS_Main
     Public gint2LineFlag As Integer
     Public gintMax_colam As Integer
     Public gstrCSV_File_Name As String
-    Public gstrCSV_File_Co As Integer
+    Public gintCSV_File_Co As Integer
     Public gintOK_Co As Integer
     Public gintNG_Co As Integer
     Public gintWrite_Co As Integer
@@ -155,7 +155,7 @@ Public Module ModH7832RS_Main
     Public gintIni端末 As Integer
     Public gstrIni端末名称 As String
     Public glngIni担当者 As Long
-    Public gintInt複数起動 As Integer
+    Public gintIni複数起動 As Integer
     Public gstrIniオラクル As String
     Public gstrIniCSV_READ_PATH As String
     Public gstrIniCSV_READ_PATHLast As String

@@ -64,9 +64,9 @@ Partial Public Class mFrmH7832RS
                     End If
                 End With
                 Me.CntFP.cntsubFP_Disp(5)
-                ' The preview opens with type 3 only when subPDFFile_Out returns 0. Any other
+                ' The preview opens with type 3 only when FncPDFFile_Out returns 0. Any other
                 ' result skips it.
-                intPDF = subPDFFile_Out()
+                intPDF = FncPDFFile_Out()
                 If intPDF = 0 Then
                     gintPrintType = 3
                     frmPrintPreview.ShowDialog()
@@ -96,7 +96,7 @@ Partial Public Class mFrmH7832RS
                     Call sub画面初期化()
                 Else
                     Me.txtCSV_File.Text = gstrCSV_File_Name
-                    Me.lblRead_Co.Text = Format(gstrCSV_File_Co, "#,##0")
+                    Me.lblRead_Co.Text = Format(gintCSV_File_Co, "#,##0")
 
                     ' After a file is picked, only F1, F3 and F10 stay on. Focus moves to F10 so
                     ' reading is the next step.

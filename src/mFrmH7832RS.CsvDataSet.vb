@@ -10,31 +10,31 @@ Partial Public Class mFrmH7832RS
     '/* 関数名 CSV_Data_Set                                                                         */
     '/* 機能　 項目振り分け関数                                                                                                                    */
     '/************************************************************************************************/
-    Private Function FncFncCSV_Data_Set(ByVal intLine As Integer, ByVal intXml As Integer, ByVal strData As String) As Boolean
+    Private Function FncCSV_Data_Set(ByVal intLine As Integer, ByVal intXml As Integer, ByVal strData As String) As Boolean
         ' Maps one imported cell (strData) for row intLine into the booking field chosen by
         ' intXml. The result is always True because no path sets it to False. A rejected value is
         ' reported only through .mintERR and .mstrErr on the row, so callers must read those
         ' fields, not the return value.
-        FncFncCSV_Data_Set = True
-        Dim MinateCode As Integer
-        Dim TANTO_CD As Integer
-        Dim gintKAIKEI_CD As Integer
-        Dim gintKAIKEI As Integer
+        FncCSV_Data_Set = True
+        Dim intMaster_Check As Integer
+        Dim intKEN_CD As Integer
+        Dim intSYO_KIN As Integer
+        Dim intNAI_KIN As Integer
         Dim strMsg As String = ""
-        MinateCode = 0
-        TANTO_CD = 0
-        Dim To_Nm As String = ""
-        gintKAIKEI = 0
-        gintKAIKEI_CD = 0
+        intMaster_Check = 0
+        intKEN_CD = 0
+        Dim strTANTO As String = ""
+        intSYO_KIN = 0
+        intNAI_KIN = 0
 
         ' Item definitions are read only for indexes below 90. For the error columns 90 and 91,
-        ' strMsg stays empty and MinateCode stays 0.
+        ' strMsg stays empty and intMaster_Check stays 0.
         If intXml < 90 Then
             strMsg = gudt項目Data(intXml).strName.Trim
             ' An intCheck of 1 turns on the master-data check for this column. Any other value
             ' stores the cell unchecked. Columns B, C, D, E, F, P, Q, AD, AF, AG and AH are
             ' checked whatever this setting is.
-            MinateCode = gudt項目Data(intXml).intCheck
+            intMaster_Check = gudt項目Data(intXml).intCheck
         End If
         '/* データー格納 */
         With gudtYoyaku(intLine)
@@ -47,7 +47,7 @@ Partial Public Class mFrmH7832RS
                     ' here and propagate to the caller. Fractional text is rounded, so "2.5"
                     ' becomes 2. The same holds for every numeric column below.
                     .gintTENPO = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncTenpo_Check(.gintTENPO) = False Then
                             ' mintERR is only ever set to 1 here and never cleared, so a single
                             ' bad column leaves the whole row marked.
@@ -94,7 +94,7 @@ Partial Public Class mFrmH7832RS
                     .gintKYAKU = CInt(strData.Trim)
                 Case 11                                          'I:料金コード
                     .glngRYOKOU = CLng(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncRyokou_Check(.glngRYOKOU) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .glngRYOKOU & ")"
@@ -103,20 +103,20 @@ Partial Public Class mFrmH7832RS
                             ' is 0. Whichever of this column and columns J or K is handled last
                             ' decides gintKEN and gstrR_TANTO.
                             If gudt項目Data(12).intFlag = 0 Then
-                                ' TANTO_CD and To_Nm are shared outputs, and the second
+                                ' intKEN_CD and strTANTO are shared outputs, and the second
                                 ' FncRyokou_Get call repeats this same lookup. A lookup returning
                                 ' False leaves the fields unchanged. A prefecture set here skips
                                 ' the master 503 check that column J applies to its own value.
-                                If FncRyokou_Get(.glngRYOKOU, TANTO_CD, To_Nm) = True Then .gintKEN = TANTO_CD
+                                If FncRyokou_Get(.glngRYOKOU, intKEN_CD, strTANTO) = True Then .gintKEN = intKEN_CD
                             End If
                             If gudt項目Data(13).intFlag = 0 Then
-                                If FncRyokou_Get(.glngRYOKOU, TANTO_CD, To_Nm) = True Then .gstrR_TANTO = To_Nm
+                                If FncRyokou_Get(.glngRYOKOU, intKEN_CD, strTANTO) = True Then .gstrR_TANTO = strTANTO
                             End If
                         End If
                     End If
                 Case 12                                          'J:県No
                     .gintKEN = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         ' This check covers only a prefecture read from column J, not one filled
                         ' in from the rate code in column I.
                         If FncSName_Check(503, .gintKEN) = False Then
@@ -128,7 +128,7 @@ Partial Public Class mFrmH7832RS
                     .gstrR_TANTO = strData.Trim
                 Case 14                                          'L:手配コード
                     .glngTEHAI = CLng(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncTehai_Check(.glngTEHAI) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .glngTEHAI & ")"
@@ -137,7 +137,7 @@ Partial Public Class mFrmH7832RS
                                 ' The handling staff is defaulted only when item 15's intFlag is 0
                                 ' and the lookup succeeds. If column M is handled later, its file
                                 ' value replaces this default.
-                                If FncTehai_Get(.glngTEHAI, To_Nm) = True Then .gstrT_TANTO = To_Nm
+                                If FncTehai_Get(.glngTEHAI, strTANTO) = True Then .gstrT_TANTO = strTANTO
                             End If
                         End If
                     End If
@@ -145,7 +145,7 @@ Partial Public Class mFrmH7832RS
                     .gstrT_TANTO = strData.Trim
                 Case 16                                          'N:案内
                     .gintANNAI = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncAnnai_Check(.gintANNAI) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintANNAI & ")"
@@ -173,7 +173,7 @@ Partial Public Class mFrmH7832RS
                     .gstrDANNAME3 = strData.Trim
                 Case 23                                          'U:予備1コード
                     .gintTEKI1_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncSName_Check(507, .gintTEKI1_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintTEKI1_CD & ")"
@@ -183,7 +183,7 @@ Partial Public Class mFrmH7832RS
                     .gstrTEKI1_NM = strData.Trim
                 Case 25                                          'W:種別
                     .gintTYPE_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncSName_Check(501, .gintTYPE_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintTYPE_CD & ")"
@@ -191,7 +191,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 26                                          'X:パターン
                     .gintPAT_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncSName_Check(502, .gintPAT_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintPAT_CD & ")"
@@ -199,7 +199,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 27                                          'Y:初宿者
                     .gintSYOKU_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncSName_Check(504, .gintSYOKU_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintSYOKU_CD & ")"
@@ -207,7 +207,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 28                                          'Z:前泊ホテル
                     .gintZEN_HOTEL = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncHotel_Check(.gintZEN_HOTEL) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintZEN_HOTEL & ")"
@@ -215,7 +215,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 29                                          'AA:当泊ホテル
                     .gintTOU_HOTEL = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncHotel_Check(.gintTOU_HOTEL) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintTOU_HOTEL & ")"
@@ -237,7 +237,7 @@ Partial Public Class mFrmH7832RS
                     End Select
                 Case 33                                          'AE:成約状況
                     .gintSTATUS = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncSName_Check(505, .gintSTATUS) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintSTATUS & ")"
@@ -282,7 +282,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 39                                          'AK:料理コード　大人
                     .gintKYA1_SYO_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         ' The meal code is checked and priced under .gintTENPO, the store from
                         ' column A of this same row. Column A must be handled before this column,
                         ' or the check and the price lookup use whatever store value the row
@@ -292,15 +292,13 @@ Partial Public Class mFrmH7832RS
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintKYA1_SYO_CD & ")"
                         Else
                             If gudt項目Data(41).intFlag = 0 Then
-                                ' Here gintKAIKEI and gintKAIKEI_CD are the locals, not the row
-                                ' fields .gintKAIKEI and .gintKAIKEI_CD of columns AF and AD. The
-                                ' first output fills the small price and the second fills the full
-                                ' price. Each default is set only when the lookup returns True and
-                                ' that target's own item (41 or 42) has intFlag 0.
-                                If FncRyouri_Get(.gintTENPO, .gintKYA1_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintKYA1_SYO_KIN = gintKAIKEI
+                                ' The first output fills the small price and the second fills the
+                                ' full price. Each default is set only when the lookup returns True
+                                ' and that target's own item (41 or 42) has intFlag 0.
+                                If FncRyouri_Get(.gintTENPO, .gintKYA1_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintKYA1_SYO_KIN = intSYO_KIN
                             End If
                             If gudt項目Data(42).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintKYA1_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintKYA1_MAI_KIN = gintKAIKEI_CD
+                                If FncRyouri_Get(.gintTENPO, .gintKYA1_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintKYA1_MAI_KIN = intNAI_KIN
                             End If
                         End If
                     End If
@@ -317,16 +315,16 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 44                                          'AP:料理コード　こども
                     .gintKYA2_SYO_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncRyouri_Check(.gintTENPO, .gintKYA2_SYO_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintKYA2_SYO_CD & ")"
                         Else
                             If gudt項目Data(46).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintKYA2_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintKYA2_SYO_KIN = gintKAIKEI
+                                If FncRyouri_Get(.gintTENPO, .gintKYA2_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintKYA2_SYO_KIN = intSYO_KIN
                             End If
                             If gudt項目Data(47).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintKYA2_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintKYA2_MAI_KIN = gintKAIKEI_CD
+                                If FncRyouri_Get(.gintTENPO, .gintKYA2_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintKYA2_MAI_KIN = intNAI_KIN
                             End If
                         End If
                     End If
@@ -343,16 +341,16 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 49                                          'AU:料理コード　幼児
                     .gintKYA3_SYO_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncRyouri_Check(.gintTENPO, .gintKYA3_SYO_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintKYA3_SYO_CD & ")"
                         Else
                             If gudt項目Data(51).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintKYA3_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintKYA3_SYO_KIN = gintKAIKEI
+                                If FncRyouri_Get(.gintTENPO, .gintKYA3_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintKYA3_SYO_KIN = intSYO_KIN
                             End If
                             If gudt項目Data(52).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintKYA3_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintKYA3_MAI_KIN = gintKAIKEI_CD
+                                If FncRyouri_Get(.gintTENPO, .gintKYA3_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintKYA3_MAI_KIN = intNAI_KIN
                             End If
                         End If
                     End If
@@ -369,16 +367,16 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 54                                          'AZ:料理コード　添寝
                     .gintTEN_SYO_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncRyouri_Check(.gintTENPO, .gintTEN_SYO_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintTEN_SYO_CD & ")"
                         Else
                             If gudt項目Data(56).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintTEN_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintTEN_SYO_KIN = gintKAIKEI
+                                If FncRyouri_Get(.gintTENPO, .gintTEN_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintTEN_SYO_KIN = intSYO_KIN
                             End If
                             If gudt項目Data(57).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintTEN_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintTEN_MAI_KIN = gintKAIKEI_CD
+                                If FncRyouri_Get(.gintTENPO, .gintTEN_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintTEN_MAI_KIN = intNAI_KIN
                             End If
                         End If
                     End If
@@ -395,16 +393,16 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 59                                          'BE:料理コード　女人
                     .gintJYO_SYO_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncRyouri_Check(.gintTENPO, .gintJYO_SYO_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintJYO_SYO_CD & ")"
                         Else
                             If gudt項目Data(61).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintJYO_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintJYO_SYO_KIN = gintKAIKEI
+                                If FncRyouri_Get(.gintTENPO, .gintJYO_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintJYO_SYO_KIN = intSYO_KIN
                             End If
                             If gudt項目Data(62).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintJYO_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintJYO_MAI_KIN = gintKAIKEI_CD
+                                If FncRyouri_Get(.gintTENPO, .gintJYO_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintJYO_MAI_KIN = intNAI_KIN
                             End If
                         End If
                     End If
@@ -421,16 +419,16 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 64                                          'BJ:料理コード　他他
                     .gintTA_SYO_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncRyouri_Check(.gintTENPO, .gintTA_SYO_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintTA_SYO_CD & ")"
                         Else
                             If gudt項目Data(66).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintTA_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintTA_SYO_KIN = gintKAIKEI
+                                If FncRyouri_Get(.gintTENPO, .gintTA_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintTA_SYO_KIN = intSYO_KIN
                             End If
                             If gudt項目Data(67).intFlag = 0 Then
-                                If FncRyouri_Get(.gintTENPO, .gintTA_SYO_CD, gintKAIKEI, gintKAIKEI_CD) = True Then .gintTA_MAI_KIN = gintKAIKEI_CD
+                                If FncRyouri_Get(.gintTENPO, .gintTA_SYO_CD, intSYO_KIN, intNAI_KIN) = True Then .gintTA_MAI_KIN = intNAI_KIN
                             End If
                         End If
                     End If
@@ -448,7 +446,7 @@ Partial Public Class mFrmH7832RS
                     .gstrMEMO3 = strData.Trim
                 Case 71                                          'BQ:バスコード
                     .gintBUS_CD = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncBus_Check(.gintBUS_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintBUS_CD & ")"
@@ -458,7 +456,7 @@ Partial Public Class mFrmH7832RS
                     .gintBUS_DAI = CInt(strData.Trim)
                 Case 73                                          'BS:利用店コード
                     .glngTEN_CD = CLng(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncTenjyo_Check(.glngTEN_CD) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .glngTEN_CD & ")"
@@ -470,7 +468,7 @@ Partial Public Class mFrmH7832RS
                     .gstrREN_TEL = strData.Trim
                 Case 76                                          'BV:担当コード
                     .gintTANTO = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncTanto_Check(.gintTANTO) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintTANTO & ")"
@@ -478,7 +476,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 77                                          'BW:受信手段
                     .gintSYUDAN = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncSName_Check(506, .gintSYUDAN) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintSYUDAN & ")"
@@ -487,8 +485,8 @@ Partial Public Class mFrmH7832RS
                 Case 78                                          'BX:変更日時
                     .gintHENKOU_D = CInt(strData.Trim)
                     ' Unlike the reception and departure dates, the change date and change time
-                    ' are checked only when MinateCode is 1.
-                    If MinateCode = 1 Then
+                    ' are checked only when intMaster_Check is 1.
+                    If intMaster_Check = 1 Then
                         If FncDate_Check(.gintHENKOU_D) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintHENKOU_D & ")"
@@ -496,7 +494,7 @@ Partial Public Class mFrmH7832RS
                     End If
                 Case 79                                          'BY:変更時間
                     .gintHENKOU_T = CInt(strData.Trim)
-                    If MinateCode = 1 Then
+                    If intMaster_Check = 1 Then
                         If FncTime_Check(.gintHENKOU_T) = False Then
                             .mintERR = 1
                             .mstrErr = .mstrErr & "," & strMsg & "(" & .gintHENKOU_T & ")"

@@ -107,7 +107,7 @@ Partial Public Class mFrmH7832RS
                 FncCSV_File_Cheak = False
             Else
 
-                gstrCSV_File_Co = wintGyou_No
+                gintCSV_File_Co = wintGyou_No
             End If
         End If
 
@@ -279,22 +279,22 @@ Partial Public Class mFrmH7832RS
             If FncZero_check(strData, wint0check, wint数値型check) Then
 
                 If FncByte_check(strData, wint1, wint数値型check) Then
-                    FncFncCSV_Data_Set(intLine, intXml, strData)
+                    FncCSV_Data_Set(intLine, intXml, strData)
                 Else
-                    FncFncCSV_Data_Set(intLine, 90, "1")
-                    FncFncCSV_Data_Set(intLine, 91, wstr項目名 & "(B)")
+                    FncCSV_Data_Set(intLine, 90, "1")
+                    FncCSV_Data_Set(intLine, 91, wstr項目名 & "(B)")
                 End If
 
 
             Else
-                FncFncCSV_Data_Set(intLine, 90, "1")
-                FncFncCSV_Data_Set(intLine, 91, wstr項目名 & "(Z)")
+                FncCSV_Data_Set(intLine, 90, "1")
+                FncCSV_Data_Set(intLine, 91, wstr項目名 & "(Z)")
             End If
         Else
             ' A failed check does not stop the row; it sets slot 90 to "1" and slot 91 to the
             ' field name with (N), (Z) or (B), and the function still returns True.
-            FncFncCSV_Data_Set(intLine, 90, "1")
-            FncFncCSV_Data_Set(intLine, 91, wstr項目名 & "(N)")
+            FncCSV_Data_Set(intLine, 90, "1")
+            FncCSV_Data_Set(intLine, 91, wstr項目名 & "(N)")
 
         End If
 

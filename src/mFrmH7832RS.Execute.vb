@@ -176,7 +176,7 @@ Partial Public Class mFrmH7832RS
     ''' Returns the save dialog status: 0 for saved, 1 for failed, 2 for cancelled, anything else
     ''' for an error. Each status shows its own message.
     ''' </summary>
-    Private Function subPDFFile_Out() As Integer
+    Private Function FncPDFFile_Out() As Integer
 
         ' Both full-width and half-width spaces are removed from the header title before it is
         ' used in the dialog title and file name.
@@ -189,9 +189,9 @@ Partial Public Class mFrmH7832RS
 
         Dim strFileName As String = gobjCommDB.mstrCSV_Write_File_Name
 
-        subPDFFile_Out = gobjCommDB.mintCSV_Write_Status
+        FncPDFFile_Out = gobjCommDB.mintCSV_Write_Status
 
-        Select Case subPDFFile_Out
+        Select Case FncPDFFile_Out
             Case 0  'タイトル出力ＯＫ
                 ' If the message cannot be read, the message already in the panel is shown again.
                 If gobjCommDB.FncGET_MSG(29, 29) = True Then
