@@ -315,8 +315,6 @@ Partial Public Class mFrmH7832RS
     '   Returns:    
     Private Sub subHome_Key_Down(ByVal intTag As Integer)
 
-        Dim intGotFocus As Integer
-
         ' intTag indexes gudt項目Data, and that row's intColam picks which master the lookup shows.
         Dim intMaster As Integer = gudt項目Data(intTag).intColam
         Dim objFormMASTER_GET As New frmMASTER_GET.mfrmMASTER_GET                     'ﾏｽﾀｰ検索
@@ -339,7 +337,6 @@ Partial Public Class mFrmH7832RS
             ' skipped. It is cleared again only when a staff member is picked (case 14) or at the
             ' end of subTANTO_Get.
             Me.mblnChk_Cancel = True
-            intGotFocus = objFormMASTER_GET.mintInMaster
             ' Both condition flags are set False above, so the lookup keeps its own height. 500
             ' and 525 apply only when one or both conditions are turned on.
             If .mblnInCond1_Flag = True Then
@@ -465,7 +462,6 @@ Partial Public Class mFrmH7832RS
     End Sub
 #Region "ＣＳＶ出力"
     Private Sub subＣＳＶ書出処理()
-        Dim strCSV_File_Name As String                      '出力時のファイル名  
         Dim intCSV_Status As Integer                        '出力時の状況
 
         With gobjCommDB
@@ -492,7 +488,6 @@ Partial Public Class mFrmH7832RS
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".CSV"                          'CSVﾁｪｯｸ
         gobjCommDB.pfcCSV_Write_Main()
 
-        strCSV_File_Name = gobjCommDB.mstrCSV_Write_File_Name
         intCSV_Status = gobjCommDB.mintCSV_Write_Status
 
         If intCSV_Status = 0 Then               'ＣＳＶファイルを作成しました。

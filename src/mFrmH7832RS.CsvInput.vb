@@ -13,7 +13,6 @@ Partial Public Class mFrmH7832RS
         Dim wstrMsg01 As String
         Dim StRd_CSV As System.IO.StreamReader
         Dim wstrbuff As String
-        Dim i1, i2, i3, i4, i5 As Integer
         Dim wstrAryReadCsv() As String
         Dim wintGyou_No As Integer
 
@@ -118,7 +117,6 @@ Partial Public Class mFrmH7832RS
 #Region "IN-Main"
     Private Function FncCSV読込処理(ByVal strFile As String) As Boolean
         Dim wstrbuff As String
-        Dim i1, i2, i3, i4, i5 As Integer
         Dim wstrAryReadCsv() As String
         Dim StRd_CSV As System.IO.StreamReader
         Dim wintGyou_No, wintData_No As Integer
@@ -251,7 +249,7 @@ Partial Public Class mFrmH7832RS
     End Function
 
     Private Function FncCSV_Data_Check_Main(ByVal intLine As Integer, ByVal intXml As Integer, ByVal strData As String) As Boolean
-        Dim wint1 As Integer
+        Dim wintByteCheck As Integer
         Dim wint数値型check As Integer
         Dim wint0check As Integer
         Dim wstr項目名 As String = gudt項目Data(intXml).strName.Trim
@@ -260,7 +258,7 @@ Partial Public Class mFrmH7832RS
 
         wint数値型check = gudt項目Data(intXml).intNumeric
         wint0check = gudt項目Data(intXml).intZero
-        wint1 = gudt項目Data(intXml).intByte
+        wintByteCheck = gudt項目Data(intXml).intByte
 
         ' An empty field becomes " " for text or "0" for numbers, so a required numeric field
         ' left blank fails the zero check as (Z), not the numeric check.
@@ -278,7 +276,7 @@ Partial Public Class mFrmH7832RS
 
             If FncZero_check(strData, wint0check, wint数値型check) Then
 
-                If FncByte_check(strData, wint1, wint数値型check) Then
+                If FncByte_check(strData, wintByteCheck, wint数値型check) Then
                     FncCSV_Data_Set(intLine, intXml, strData)
                 Else
                     FncCSV_Data_Set(intLine, 90, "1")
@@ -316,8 +314,6 @@ Partial Public Class mFrmH7832RS
 
 
     Private Function FncZero_check(ByVal strData As String, ByVal intZero As Integer, ByVal intNumeric As Integer) As Boolean
-        Dim wstr1 As String
-        Dim wint1 As Integer
 
         FncZero_check = True
 
@@ -338,18 +334,16 @@ Partial Public Class mFrmH7832RS
 
     End Function
     Private Function FncByte_check(ByVal strData As String, ByVal intByte As Integer, ByVal intnumeric As Integer) As Boolean
-        Dim wstr1 As String
-        Dim wint1 As Integer
+        Dim wintByteCount As Integer
         Dim wlngMax As Long
-        Dim encSHIFT_JIS As System.Text.Encoding
 
         FncByte_check = True
 
         '数値ならMaxカラムMAX値をセット
         If intnumeric = 0 Then
             'Shift-JIS に変換  おおよそのバイト数を取得
-            wint1 = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strData)
-            If wint1 > intByte Then
+            wintByteCount = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strData)
+            If wintByteCount > intByte Then
                 FncByte_check = False
             End If
         Else

@@ -187,8 +187,6 @@ Partial Public Class mFrmH7832RS
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
         gobjCommDB.pfcCSV_Write_Main()
 
-        Dim strFileName As String = gobjCommDB.mstrCSV_Write_File_Name
-
         FncPDFFile_Out = gobjCommDB.mintCSV_Write_Status
 
         Select Case FncPDFFile_Out

@@ -21,9 +21,8 @@ Partial Public Class mFrmH7832RS
         End If
 
         'DB Connect
-        If mcnnMate.State = 0 Then
-            ' State 0 is ConnectionState.Closed, so a new connection is opened only when none is
-            ' open yet.
+        If mcnnMate.State = ConnectionState.Closed Then
+            ' A new connection is opened only when none is open yet.
             If gobjCommDB.pfcDBOpen = False Then          'DB接続失敗で修了
                 MsgBox("データベースに接続できませんでした。強制終了いたします。")
                 End
@@ -280,7 +279,7 @@ Partial Public Class mFrmH7832RS
         ElseIf e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F24 Then   'ファンクションキーF1～F24
             ' The F1 to F24 key codes are consecutive, so F1 maps to 1 and F5 maps to 5; the
             ' number passed never includes Shift.
-            CntFP.cntFkey_Down_Chk(CInt(e.KeyCode - Keys.F1 + 1S))
+            CntFP.cntFkey_Down_Chk(CInt(e.KeyCode - Keys.F1 + 1))
         End If
 
 
